@@ -1,0 +1,6 @@
+''' <summary>
+''' Declares no members. Anything added here is visible across the namespace without qualification.
+''' </summary>
+Module Module4
+
+End Module
