@@ -455,7 +455,7 @@ Public Class frmMain
         ' shown instead.
         If IsConnectionAvailable() Then
             Try
-                System.Diagnostics.Process.Start(Application.StartupPath + "\ContactImporter.exe")
+                System.Diagnostics.Process.Start(Application.StartupPath + "/ContactImporter.exe")
             Catch ex As Exception
 
                 geezerMsgBoxSmall("Unable to find Contact Importer program")
