@@ -1,17 +1,186 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Text
+
+''' <summary>The tray program's jobs, through frmMain and its popup as Module1 starts them.</summary>
 Public Class TrayTests
-    <Fact>
-    Public Sub LoginOpensThePopupAtTheBottomRightWithThePortal()
+    Implements IDisposable
+
+    Private Const Key As String = "Software\Beep\norleTro"
+    Private ReadOnly main As frmMain
+
+    Public Sub New()
+        Module1.exitgeezer = False
         Module1.FormMain = New frmMain
-        Dim main As frmMain = Module1.FormMain
+        main = Module1.FormMain
         main.Show()
         Pump(200)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not main.IsDisposed Then main.mnuExit.PerformClick()
+        Pump(100)
+    End Sub
+
+    Private ReadOnly Property Popup As norleTro
+        Get
+            Return CType(Field(main, "FormWeb"), norleTro)
+        End Get
+    End Property
+
+    Private Function MenuVisible(ByVal index As Integer) As Boolean
+        Return main.ntfSystemInfo.ContextMenu.MenuItems(index).Visible
+    End Function
+
+    <Fact>
+    Public Sub WelcomeBalloonCountsOnlyTheFirstTwoLaunches()
+        RegDelete(Key, "DisplayWelcomeMsg")
+        Dim counts As New List(Of String)
+        For i As Integer = 1 To 3
+            Using launch As New frmMain
+                launch.Show()
+                Pump(100)
+                counts.Add(RegRead(Key, "DisplayWelcomeMsg"))
+                launch.ntfSystemInfo.Visible = False
+            End Using
+        Next
+        Assert.Equal({"1", "2", "2"}, counts)
+    End Sub
+
+    <Fact>
+    Public Sub UpdateCheckNagsWhileOutOfDateAndResetsWhenCurrent()
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim served As String = "9.1.0"
+        Dim server As New Threading.Thread(
+            Sub()
+                Try
+                    Do
+                        Using conn As TcpClient = listener.AcceptTcpClient()
+                            Dim stream As NetworkStream = conn.GetStream()
+                            Dim buffer(4095) As Byte
+                            Dim request As String = Encoding.ASCII.GetString(buffer, 0, stream.Read(buffer, 0, buffer.Length))
+                            Dim body As String = If(request.Contains("http://www.updates.example/version/version.txt"), served, "")
+                            Dim reply As Byte() = Encoding.ASCII.GetBytes("HTTP/1.0 200 OK" & vbCrLf & "Content-Length: " & body.Length & vbCrLf & vbCrLf & body)
+                            stream.Write(reply, 0, reply.Length)
+                        End Using
+                    Loop
+                Catch ex As SocketException
+                End Try
+            End Sub)
+        server.Start()
+        Dim oldProxy As IWebProxy = WebRequest.DefaultWebProxy
+        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & CType(listener.LocalEndpoint, IPEndPoint).Port)
+        Try
+            RegWrite(Key, "timesNotified", "6")
+            Module4.getVersionFromWeb()
+            Assert.Equal("7", RegRead(Key, "timesNotified"))
+            served = New AssemblyInfo().Version
+            Module4.getVersionFromWeb()
+            Assert.Equal("0", RegRead(Key, "timesNotified"))
+        Finally
+            WebRequest.DefaultWebProxy = oldProxy
+            listener.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LoginOpensThePortalBottomRightAndLaterClicksToggleIt()
+        Assert.True(MenuVisible(mnuLocLogin))
+        Assert.False(MenuVisible(mnuLocShow) Or MenuVisible(mnuLocHide))
         main.mnuLogin.PerformClick()
-        Pump(3000)
-        Dim web As norleTro = CType(Field(main, "FormWeb"), norleTro)
-        Assert.True(web.Visible)
-        Assert.Equal("http://www.textportal.example/desktop/", web.WebBrowser1.Text)
-        IO.File.AppendAllText("/tmp/dbg.txt", "prev=" & CStr(Field(main, "prevConnStatus")) & " vis=" & web.WebBrowser1.Visible & " pic=" & web.PictureBox1.Visible & vbLf)
-        Assert.True(web.WebBrowser1.Visible)
+        Pump(500)
+        Dim area As Rectangle = Screen.GetWorkingArea(New Rectangle)
+        Assert.True(Popup.Visible)
+        Assert.Equal(New Point(area.Width - Popup.Width, area.Height - Popup.Height), Popup.Location)
+        Assert.Equal("http://www.textportal.example/desktop/", Popup.WebBrowser1.Text)
+        Assert.True(Popup.WebBrowser1.Visible)
+        Assert.Equal({False, True, False}, {MenuVisible(mnuLocShow), MenuVisible(mnuLocHide), MenuVisible(mnuLocLogin)})
+
+        main.mnuHide.PerformClick()
+        Assert.False(Popup.Visible)
+        Assert.Equal({True, False}, {MenuVisible(mnuLocShow), MenuVisible(mnuLocHide)})
+        main.mnuShow.PerformClick()
+        Assert.True(Popup.Visible)
+        Assert.Equal({False, True}, {MenuVisible(mnuLocShow), MenuVisible(mnuLocHide)})
+    End Sub
+
+    <Fact>
+    Public Sub MonitorSwapsIconAndPopupWhenTheConnectionDropsAndReturns()
+        main.mnuLogin.PerformClick()
+        Pump(500)
+        Dim connectedIcon As Icon = main.ntfSystemInfo.Icon
+        Try
+            SetLink(False)
+            CallPrivate(main, "foreground_checkNetConn")
+            Assert.True(Popup.picLostNet.Visible)
+            Assert.False(Popup.WebBrowser1.Visible)
+            Assert.NotSame(connectedIcon, main.ntfSystemInfo.Icon)
+        Finally
+            SetLink(True)
+        End Try
+        Dim lostIcon As Icon = main.ntfSystemInfo.Icon
+        CallPrivate(main, "foreground_checkNetConn")
+        Assert.False(Popup.picLostNet.Visible)
+        Assert.True(Popup.WebBrowser1.Visible)
+        Assert.NotSame(lostIcon, main.ntfSystemInfo.Icon)
+    End Sub
+
+    <Fact>
+    Public Sub PopupButtonsHideResizeAndRefresh()
+        main.mnuLogin.PerformClick()
+        Pump(300)
+        Dim area As Rectangle = Screen.GetWorkingArea(New Rectangle)
+        Popup.btnMaximise.PerformClick()
+        Assert.Equal(Math.Min(580, area.Height), Popup.Height)
+        Assert.Equal(area.Height - Popup.Height, Popup.Top)
+        Assert.False(Popup.btnMaximise.Enabled)
+        Popup.btnStandard.PerformClick()
+        Assert.Equal(380, Popup.Height)
+        Assert.Equal(area.Height - 380, Popup.Top)
+        Popup.btnRefresh.PerformClick()
+        Assert.Equal("http://www.textdesk.example/desktop/", Popup.WebBrowser1.Text)
+        Popup.btnTray.PerformClick()
+        Assert.False(Popup.Visible)
+        Assert.True(MenuVisible(mnuLocShow))
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTitleAndVersionAndIsDisabledWhileOpen()
+        Dim enabledWhileOpen As Boolean = True
+        Dim texts As List(Of String) = WithDialogs(Of frmAbout)(
+            Sub() main.MenuItem1.PerformClick(),
+            Sub(about) enabledWhileOpen = main.MenuItem1.Enabled)
+        Assert.Single(texts)
+        Assert.Contains("norleTro", texts(0))
+        Assert.Contains("Version 1.0.0.0", texts(0))
+        Assert.False(enabledWhileOpen)
+        Assert.True(main.MenuItem1.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub ImportContactsNeedsAConnectionAndTheImporter()
+        Dim texts As List(Of String) = WithDialogs(Of frmInfoSmall)(Sub() main.mnuContacts.PerformClick())
+        Assert.Equal({"Unable to find Contact Importer program"}, texts)
+        Try
+            SetLink(False)
+            texts = WithDialogs(Of frmInfoSmall)(Sub() main.mnuContacts.PerformClick())
+        Finally
+            SetLink(True)
+        End Try
+        Assert.Equal({"Unable to Proceed. No Internet connection available"}, texts)
+    End Sub
+
+    <Fact>
+    Public Sub ExitRemovesTheIconAndClosesTheForms()
+        main.mnuLogin.PerformClick()
+        Pump(200)
+        Dim web As norleTro = Popup
         main.mnuExit.PerformClick()
+        Pump(100)
+        Assert.False(main.ntfSystemInfo.Visible)
+        Assert.True(Module1.exitgeezer)
+        Assert.True(main.IsDisposed)
+        Assert.True(web.IsDisposed)
     End Sub
 End Class
