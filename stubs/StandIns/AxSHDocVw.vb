@@ -15,6 +15,12 @@ Namespace AxSHDocVw
             Text = URL
         End Sub
 
+        ''' <summary>Like the ActiveX control, its window is made with its form's, on the form's thread.</summary>
+        Protected Overrides Sub OnParentChanged(ByVal e As EventArgs)
+            MyBase.OnParentChanged(e)
+            If Parent IsNot Nothing Then AddHandler Parent.HandleCreated, Sub() If Not IsHandleCreated Then CreateHandle()
+        End Sub
+
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
         End Sub
 

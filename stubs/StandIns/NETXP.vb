@@ -38,6 +38,8 @@ Namespace NETXP.Components
         Inherits System.ComponentModel.Component
 
         Private WithEvents trayIcon As New NotifyIcon
+        ' The shell shows balloons whatever thread asks; here the balloon is a window of the icon's thread.
+        Private ReadOnly uiContext As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
 
         Public Event Click As EventHandler
         Public Event DoubleClick As EventHandler
@@ -79,12 +81,22 @@ Namespace NETXP.Components
         End Property
 
         Public Sub ShowBalloon(ByVal title As String, ByVal text As String, ByVal flags As NotifyInfoFlags, ByVal timeout As Integer)
-            trayIcon.ShowBalloonTip(timeout, title, text, CType(flags, ToolTipIcon))
+            If uiContext Is Nothing Then
+                trayIcon.ShowBalloonTip(timeout, title, text, CType(flags, ToolTipIcon))
+            Else
+                uiContext.Post(Sub(state) trayIcon.ShowBalloonTip(timeout, title, text, CType(flags, ToolTipIcon)), Nothing)
+            End If
+        End Sub
+
+        ' NotifyIcon here also clicks on the right button, which opens the context menu instead.
+        Private lastButton As MouseButtons = MouseButtons.Left
+
+        Private Sub trayIcon_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles trayIcon.MouseDown
+            lastButton = e.Button
         End Sub
 
         Private Sub trayIcon_Click(ByVal sender As Object, ByVal e As EventArgs) Handles trayIcon.Click
-            If TypeOf e Is MouseEventArgs AndAlso CType(e, MouseEventArgs).Button <> MouseButtons.Left Then Return
-            RaiseEvent Click(Me, e)
+            If lastButton = MouseButtons.Left Then RaiseEvent Click(Me, e)
         End Sub
 
         Private Sub trayIcon_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles trayIcon.DoubleClick
