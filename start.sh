@@ -15,6 +15,7 @@ if ! (exec 3<>"/dev/tcp/127.0.0.1/$port") 2>/dev/null; then
 fi
 export http_proxy="http://127.0.0.1:$port" MONO_IOMAP=all
 cd out
+cp -n ../stubs/StandIns/OutlookContacts.csv ../stubs/StandIns/AddressBook.csv . 2>/dev/null || true
 if [ "${2:-}" = "--phone" ]; then
   socat pty,raw,echo=0,link=COM3 EXEC:"mono ../stubs/Phone/bin/Debug/Phone.exe ../stubs/Phone/phonebook.txt" &
   sleep 1
