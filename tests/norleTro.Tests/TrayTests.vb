@@ -102,6 +102,7 @@ Public Class TrayTests
         Assert.Equal({True, False}, {MenuVisible(mnuLocShow), MenuVisible(mnuLocHide)})
         main.mnuShow.PerformClick()
         Assert.True(Popup.Visible)
+        Assert.Equal(New Point(area.Width - Popup.Width, area.Height - Popup.Height), Popup.Location)
         Assert.Equal({False, True}, {MenuVisible(mnuLocShow), MenuVisible(mnuLocHide)})
     End Sub
 
