@@ -65,17 +65,18 @@ Public Class EditorTests
             Assert.Equal("64466666666", editor.TextBox_International.Text)
             editor.ComboBox_Country.SelectedItem = "Australia"
 
+            Dim leaveEditBox As Func(Of List(Of String)) = Function() WithDialogs(Of frmInfoSmall)(Sub() CallPrivate(editor, "GroupBox3_OnExit", editor.GroupBox3, EventArgs.Empty))
             editor.TextBox_PhoneNumber.Text = "04abc"
-            Dim refused As List(Of String) = WithDialogs(Of frmInfoSmall)(Sub() CallPrivate(editor, "GroupBox3_OnExit", editor.GroupBox3, EventArgs.Empty))
+            Dim refused As List(Of String) = leaveEditBox()
             Assert.Contains("Please enter the mobile/cell only with chars[0-9]", Assert.Single(refused))
             editor.TextBox_PhoneNumber.Text = "0499 999-999"
             editor.TextBox_FirstName.Text = "'!"
-            refused = WithDialogs(Of frmInfoSmall)(Sub() CallPrivate(editor, "GroupBox3_OnExit", editor.GroupBox3, EventArgs.Empty))
+            refused = leaveEditBox()
             Assert.Contains("The first name you have entered is invalid.", Assert.Single(refused))
             Assert.Equal("Greta", Contact(editor, "Green")(0))
 
             editor.TextBox_FirstName.Text = "Gretel"
-            Assert.Empty(WithDialogs(Of frmInfoSmall)(Sub() CallPrivate(editor, "GroupBox3_OnExit", editor.GroupBox3, EventArgs.Empty)))
+            Assert.Empty(leaveEditBox())
             Dim kept As String() = Contact(editor, "Green")
             Assert.Equal({"Gretel", "Green", "--", "0499999999", "Australia", "outlook", "n", "61499999999"}, kept)
         End Using
