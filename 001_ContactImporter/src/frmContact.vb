@@ -88,6 +88,8 @@ Public Class frmContact
 		Dim passFlag As Boolean = True
 
 		Try
+			ContactSourceSelected = "norleTro"
+			Label4.Text = "Loading contacts from --> " & ContactSourceSelected & vbCrLf & vbCrLf & "Contacts Found: "
 			getGeezerData()
 		Catch myException As System.Exception
 			geezerMsgBoxSmall("An error has occurred accessing norleTro contacts." & vbCrLf & myException.Message())

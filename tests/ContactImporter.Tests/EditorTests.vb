@@ -18,7 +18,7 @@ Public Class EditorTests
     Private Function OpenEditor(Optional ByVal phone As String = "61412345678", Optional ByVal password As String = "secret") As frmContact
         Dim editor As New frmContact("Jane Citizen", password, phone, "Australia", "")
         editor.Show()
-        For i As Integer = 1 To 300
+        For i As Integer = 1 To 900
             Pump(100)
             If editor.GroupBox2.Visible Then Exit For
         Next
@@ -137,22 +137,60 @@ Public Class EditorTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub PhoneContactsAreReadWithTheATPhoneBookCommands()
+    ''' <summary>The phone stand-in, linked by socat to a pty named COM7 in the working folder.</summary>
+    Private Function StartPhone() As Process
         File.WriteAllLines(Path.Combine(service.Folder, "phonebook.txt"), {"ME,1,+61433333333,Carol Phone", "ME,2,0444444444,Dave", "SM,1,0455555555,Erin Sim"})
         Dim phoneExe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/Phone/bin/Debug/Phone.exe"))
         Dim socat As Process = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=COM7 ""EXEC:mono " & phoneExe & " phonebook.txt""") With {.UseShellExecute = False, .WorkingDirectory = service.Folder})
+        For i As Integer = 1 To 50
+            If File.Exists(Path.Combine(service.Folder, "COM7")) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Return socat
+    End Function
+
+    <Fact>
+    Public Sub PhoneContactsAreReadWithTheATPhoneBookCommands()
+        Dim socat As Process = StartPhone()
         Try
-            For i As Integer = 1 To 50
-                If File.Exists(Path.Combine(service.Folder, "COM7")) Then Exit For
-                Threading.Thread.Sleep(100)
-            Next
             Using editor As frmContact = OpenEditor()
                 Assert.False(CBool(CallPrivate(editor, "check_Ports", 8)))
                 Assert.True(CBool(CallPrivate(editor, "check_Ports", 7)))
                 CallPrivate(editor, "btnGetContacts", 7)
                 CallPrivate(editor, "update_List_OutlookInit")
                 Assert.Equal({"61433333333 Carol Phone", "0444444444 Dave", "0455555555 Erin Sim", "0466666666 Greta Green", "0477777777 Harry Hill", "447700900123 Jack Jones", "0488888888 Kim Lee"}, Lines(editor.List_OutlookInit))
+            End Using
+        Finally
+            socat.Kill()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AfterThePhoneIsReadAnUploadReloadsEveryStoredContact()
+        Dim socat As Process = StartPhone()
+        Try
+            PhoneSelected = True
+            Dim editor As frmContact = Nothing
+            WithDialogs(Of frmInfoSmall)(Sub() editor = OpenEditor())
+            Using editor
+                Assert.Contains("0444444444 Dave", Lines(editor.List_OutlookInit))
+                Dim kim As Integer = Array.IndexOf(Lines(editor.List_OutlookInit), "0488888888 Kim Lee")
+                editor.List_OutlookInit.SelectedIndex = kim
+                editor.List_OutlookInit.SetItemChecked(kim, True)
+                editor.TextBox_PhoneNumber.Text = "0499 999 999"
+                CallPrivate(editor, "GroupBox3_OnExit", editor.GroupBox3, EventArgs.Empty)
+                Dim messages As List(Of String) = WithDialogs(Of frmInfoSmall)(
+                    Sub()
+                        editor.Button7.PerformClick()
+                        For i As Integer = 1 To 100
+                            Pump(100)
+                            If editor.List_GeezerServer.Items.Count = 3 AndAlso Not editor.Button7.Enabled Then Exit For
+                        Next
+                        Pump(1000)
+                    End Sub)
+                Assert.Equal({"Please be patient while your contacts are updated.", "Contact update complete."}, messages)
+                Assert.Equal({"0422222222 Alice Smith", "0411111111 Bob Builder", "0499999999 Kim Lee"}, Lines(editor.List_GeezerServer))
+                Assert.DoesNotContain(Lines(editor.List_OutlookInit), Function(l) l.EndsWith("Kim Lee"))
             End Using
         Finally
             socat.Kill()
