@@ -36,6 +36,19 @@ Public Class EditorTests
         Return Enumerable.Range(0, 8).Select(Function(f) contacts(f, index)).ToArray()
     End Function
 
+    ''' <summary>Clicks Upload, closing its messages, until the norleTro list holds the given number; returns the messages.</summary>
+    Private Shared Function Upload(ByVal editor As frmContact, ByVal stored As Integer) As List(Of String)
+        Return WithDialogs(Of frmInfoSmall)(
+            Sub()
+                editor.Button7.PerformClick()
+                For i As Integer = 1 To 100
+                    Pump(100)
+                    If editor.List_GeezerServer.Items.Count = stored AndAlso Not editor.Button7.Enabled Then Exit For
+                Next
+                Pump(1000)
+            End Sub)
+    End Function
+
     <Fact>
     Public Sub LoadListsServiceContactsAndNewComputerContactsSortedWithoutRepeats()
         Using editor As frmContact = OpenEditor()
@@ -105,15 +118,7 @@ Public Class EditorTests
             editor.List_OutlookInit.SetItemChecked(0, True)
             editor.List_OutlookInit.SelectedIndex = 3
             editor.List_OutlookInit.SetItemChecked(3, True)
-            Dim messages As List(Of String) = WithDialogs(Of frmInfoSmall)(
-                Sub()
-                    editor.Button7.PerformClick()
-                    For i As Integer = 1 To 100
-                        Pump(100)
-                        If editor.List_GeezerServer.Items.Count = 4 AndAlso Not editor.Button7.Enabled Then Exit For
-                    Next
-                    Pump(1000)
-                End Sub)
+            Dim messages As List(Of String) = Upload(editor, 4)
             Assert.Equal({"Please be patient while your contacts are updated.", "Contact update complete."}, messages)
             Assert.Contains("61412345678,Greta,Green,--,61466666666,n", service.StoredContacts())
             Assert.Contains("61412345678,Kim,Lee,Acme,61488888888,n", service.StoredContacts())
@@ -179,15 +184,7 @@ Public Class EditorTests
                 editor.List_OutlookInit.SetItemChecked(kim, True)
                 editor.TextBox_PhoneNumber.Text = "0499 999 999"
                 CallPrivate(editor, "GroupBox3_OnExit", editor.GroupBox3, EventArgs.Empty)
-                Dim messages As List(Of String) = WithDialogs(Of frmInfoSmall)(
-                    Sub()
-                        editor.Button7.PerformClick()
-                        For i As Integer = 1 To 100
-                            Pump(100)
-                            If editor.List_GeezerServer.Items.Count = 3 AndAlso Not editor.Button7.Enabled Then Exit For
-                        Next
-                        Pump(1000)
-                    End Sub)
+                Dim messages As List(Of String) = Upload(editor, 3)
                 Assert.Equal({"Please be patient while your contacts are updated.", "Contact update complete."}, messages)
                 Assert.Equal({"0422222222 Alice Smith", "0411111111 Bob Builder", "0499999999 Kim Lee"}, Lines(editor.List_GeezerServer))
                 Assert.DoesNotContain(Lines(editor.List_OutlookInit), Function(l) l.EndsWith("Kim Lee"))
