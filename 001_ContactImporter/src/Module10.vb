@@ -26,6 +26,7 @@ Module Module10
 
 
         fLogin.ShowDialog()
+        fLogin.Dispose()
 
         If acceptLogin = True Then
             fLogin = Nothing

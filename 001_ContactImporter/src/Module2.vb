@@ -8,8 +8,8 @@ Module Module2
     ''' <returns>If the function succeeds, the return value is true, retval.</returns>
     ''' <remarks></remarks>
     Private Declare Function InternetGetConnectedState Lib "wininet.dll" _
-                    (ByRef lpSFlags As Long, _
-                    ByVal dwReserved As Long) As Boolean
+                    (ByRef lpSFlags As Integer, _
+                    ByVal dwReserved As Integer) As Boolean
 
 #End Region
 
@@ -20,7 +20,7 @@ Module Module2
     ''' be reached.
     ''' </summary>
     Public Function IsConnectedToInternet() As Boolean
-        Dim rKey As Long
+        Dim rKey As Integer
         Try
             Dim retval As Boolean = InternetGetConnectedState(rKey, 0)
             Return retval
@@ -33,23 +33,23 @@ Module Module2
     End Function
 
     ''' <summary>
-    ''' Flags are 1 modem, 2 LAN, 4 proxy and 8 modem busy. Only a single exact flag is mapped. For
-    ''' example, 2 gives "LAN", while 6 (LAN plus proxy) or 0 returns Nothing.
+    ''' Flags are 1 modem, 2 LAN, 4 proxy and 8 modem busy. The first flag set is mapped, whatever
+    ''' other bits come with it. For example, 2 or 6 (LAN plus proxy) gives "LAN", while 0 returns Nothing.
     ''' </summary>
     Public Function InternetConnectionType() As String
-        Dim rKey As Long
+        Dim rKey As Integer
         InternetGetConnectedState(rKey, 0)
 
-        Select Case rKey
-            Case 1 To 8
-                Select Case rKey
-                    Case 1
+        Select Case rKey And &HF
+            Case 1 To 15
+                Select Case True
+                    Case (rKey And 1) <> 0
                         Return "Modem"
-                    Case 2
+                    Case (rKey And 2) <> 0
                         Return "LAN"
-                    Case 4
+                    Case (rKey And 4) <> 0
                         Return "Proxy"
-                    Case 8
+                    Case (rKey And 8) <> 0
                         Return "Modem Busy"
                 End Select
         End Select

@@ -17,6 +17,7 @@ Module Module7
         myForm.ShowDialog()
 
         ' Release the form object
+        myForm.Dispose()
         myForm = Nothing
 
         ' Pause for a short time so that the changes are apparent to the user.
@@ -32,6 +33,7 @@ Module Module7
         myForm.ShowDialog()
 
         ' Release the form object
+        myForm.Dispose()
         myForm = Nothing
 
         ' Pause for a short time so that the changes are apparent to the user.
@@ -47,12 +49,12 @@ Module Module7
         End If
     End Function
     ''' <summary>
-    ''' Only the CountryId result is returned, because the UserId result is overwritten. A blank
-    ''' value deletes the stored entry instead of writing it.
+    ''' True only when both writes succeeded. A blank value deletes the stored entry instead of
+    ''' writing it.
     ''' </summary>
     Public Function WriteUserInReg(ByVal userPhone, ByVal country) As String
         WriteUserInReg = CStr(RegWrite("Software\Beep\norleTro", "UserId", userPhone))
-        WriteUserInReg = CStr(RegWrite("Software\Beep\norleTro", "CountryId", country))
+        WriteUserInReg = CStr(RegWrite("Software\Beep\norleTro", "CountryId", country) And CBool(WriteUserInReg))
     End Function
 
     Public Function UpgradeNotifyInReg(ByVal type, ByVal mycounter) As String

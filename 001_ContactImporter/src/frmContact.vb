@@ -579,6 +579,10 @@ Public Class frmContact
 	End Sub
 	Private Function getCountry(ByVal phoneNumber As String) As String
 		Dim i As Integer
+		' A code that several countries share (33, 39, 7...) gives the user's own country where it is one of them.
+		For i = arrayCountrySize To 1 Step -1
+			If arrayCountry(0, i) = defaultCountry And phoneNumber.StartsWith(arrayCountry(1, i)) Then Return defaultCountry
+		Next
 		For i = arrayCountrySize To 1 Step -1
 			If phoneNumber.StartsWith(arrayCountry(1, i)) Then
 				Return (arrayCountry(0, i))
@@ -988,6 +992,10 @@ Public Class frmContact
 							If arrayContacts(2, i) Is Nothing Or arrayContacts(2, i) = "" Then
 								arrayContacts(2, i) = "--"
 							End If
+							For k As Integer = 0 To 2
+								' A comma or an ampersand would split the comma-joined lists or the form.
+								arrayContacts(k, i) = arrayContacts(k, i).Replace(",", "").Replace("&", "")
+							Next k
 							If Not (first_name_array Is Nothing) Then
 								first_name_array = first_name_array & "," & ReplaceStringsDB(arrayContacts(0, i))
 								last_name_array = last_name_array & "," & ReplaceStringsDB(arrayContacts(1, i))
@@ -1136,6 +1144,7 @@ Public Class frmContact
 			Thread.Sleep(200)
 			Application.DoEvents()
 			Thread.Sleep(200)
+			m_CommPort.Close()
 			Return modem1
 		Catch e As Exception
 			Label4.Text = Label4.Text & vbCrLf & "No Device Detected"
@@ -1229,7 +1238,7 @@ Public Class frmContact
 			i2 = InStr(result2, """,", CompareMethod.Text)
 			result2 = result2.Remove(0, i2 + 1)
 			i2 = InStr(result2, ",", CompareMethod.Text)
-			result2 = result2.Remove(i2 - 1, result2.Length - i2 + 1)
+			result2 = result2.Remove(0, i2).Split(vbCrLf.ToCharArray)(0)
 			memorySize = result2
 			memorySizeNo = memorySize / 10
 			memorySizeNo = Math.Round(memorySizeNo)
@@ -1270,7 +1279,7 @@ Public Class frmContact
 
 		Label4.Text = Label4.Text.Remove(Label4.Text.Length - 4, 4)
 		Label4.Text = Label4.Text & "Done" & vbCrLf
-		getMsgFromCom2("AT+CPBR ="" & initialSetting & """, m_ModemPort)
+		getMsgFromCom2("AT+CPBS=""" & memoryText & """", m_ModemPort)
 		m_CommPort.Close()
 
 	End Sub
@@ -1581,7 +1590,7 @@ Public Class frmContact
 		arrayCountry(0, 216) = "Zambia"
 		arrayCountry(0, 217) = "Zimbabwe"
 
-		arrayCountry(1, 0) = "962"
+		arrayCountry(1, 0) = "355"
 		arrayCountry(1, 1) = "33"
 		arrayCountry(1, 2) = "244"
 		arrayCountry(1, 3) = "809"
@@ -1648,7 +1657,7 @@ Public Class frmContact
 		arrayCountry(1, 64) = "596"
 		arrayCountry(1, 65) = "594"
 		arrayCountry(1, 66) = "689"
-		arrayCountry(1, 67) = "220"
+		arrayCountry(1, 67) = "241"
 		arrayCountry(1, 68) = "7"
 		arrayCountry(1, 69) = "49"
 		arrayCountry(1, 70) = "233"

@@ -107,7 +107,7 @@ L0:
             End Select
             RegWrite = True
         Else
-            ' Deleting a value that does not exist raises, so RegWrite then returns False.
+            ' Deleting from a key that does not exist raises, so RegWrite then returns False.
             If RegDelete(sKey, sValueName, lOptionalHKey) Then
                 RegWrite = True
             End If
@@ -156,8 +156,8 @@ L0:
 
 
     ''' <summary>
-    ''' Removes only the value, never the key. A missing key or a missing value both raise, so the
-    ''' result is False.
+    ''' Removes only the value, never the key. A missing key raises, so the result is False; a
+    ''' missing value is no error.
     ''' </summary>
     Function RegDelete(ByVal sKey As String, _
     ByVal sValueName As String, _
@@ -167,27 +167,27 @@ L0:
             Case HKEYS.HKEY_CLASSES_ROOT
                 Dim regKey As RegistryKey = Registry.ClassesRoot
                 regKey = Registry.ClassesRoot.OpenSubKey(sKey, True)
-                regKey.DeleteValue(sValueName)
+                regKey.DeleteValue(sValueName, False)
                 regKey.Close()
             Case HKEYS.HKEY_LOCAL_MACHINE
                 Dim regKey As RegistryKey = Registry.LocalMachine
                 regKey = Registry.LocalMachine.OpenSubKey(sKey, True)
-                regKey.DeleteValue(sValueName)
+                regKey.DeleteValue(sValueName, False)
                 regKey.Close()
             Case HKEYS.HKEY_USERS
                 Dim regKey As RegistryKey = Registry.Users
                 regKey = Registry.Users.OpenSubKey(sKey, True)
-                regKey.DeleteValue(sValueName)
+                regKey.DeleteValue(sValueName, False)
                 regKey.Close()
             Case HKEYS.HKEY_PERFORMANCE_DATA
                 Dim regKey As RegistryKey = Registry.PerformanceData
                 regKey = Registry.PerformanceData.OpenSubKey(sKey, True)
-                regKey.DeleteValue(sValueName)
+                regKey.DeleteValue(sValueName, False)
                 regKey.Close()
             Case Else
                 Dim regKey As RegistryKey = Registry.CurrentUser
                 regKey = Registry.CurrentUser.OpenSubKey(sKey, True)
-                regKey.DeleteValue(sValueName)
+                regKey.DeleteValue(sValueName, False)
                 regKey.Close()
         End Select
         RegDelete = True

@@ -26,7 +26,7 @@ Public Class NorleTroClient
         encryptor = oDES.CreateEncryptor()
 
         'Get bytes of string to be converted
-        abysdata = System.Text.Encoding.ASCII.GetBytes(sIn)
+        abysdata = System.Text.Encoding.UTF8.GetBytes(sIn)
         'Return the result
         Return Convert.ToBase64String(encryptor.TransformFinalBlock(abysdata, 0, abysdata.Length))
     End Function
@@ -43,7 +43,7 @@ Public Class NorleTroClient
         'of your Hash Provider
         decryptor = oDES.CreateDecryptor()
         abysdata = Convert.FromBase64String(sOut)
-        Return System.Text.Encoding.ASCII.GetString(decryptor.TransformFinalBlock(abysdata, 0, abysdata.Length))
+        Return System.Text.Encoding.UTF8.GetString(decryptor.TransformFinalBlock(abysdata, 0, abysdata.Length))
     End Function
 
     'The function returns MD5 of the given text.
@@ -100,7 +100,7 @@ Public Class NorleTroClient
         Dim regRet As String
 
         regRet = RegWrite("Software\Beep\norleTro", "UserId", userPhone)
-        regRet = RegWrite("Software\Beep\norleTro", "CountryId", country)
+        regRet = RegWrite("Software\Beep\norleTro", "CountryId", country) And CBool(regRet)
         Return regRet
     End Function
 

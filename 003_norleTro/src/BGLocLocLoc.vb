@@ -759,7 +759,7 @@ Public Class BGLocLocLoc
                 Case mcsDockLeft
                     ' Left and Right keep the width and stretch the height to the work area. Top
                     ' and Bottom keep the height and stretch the width.
-                    .SetBounds(iWorkSpaceLeft, iWorkSpaceTop, mfrm.Width, iWorkSpaceHeight)
+                    .SetBounds(iWorkSpaceLeft, iWorkSpaceTop, .Width, iWorkSpaceHeight)
                 Case mcsDockRight
                     ' Example: a work area at left 0 and width 1920 with a form 600 wide gives
                     ' left 1320.

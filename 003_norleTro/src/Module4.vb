@@ -51,14 +51,14 @@ Module Module4
     Private Function LoadTextFile(ByVal Url As String) As String
         Try
             Dim myWebrequest As WebRequest = WebRequest.Create(Url)
-            Dim response As HttpWebResponse = myWebrequest.GetResponse()
-            Dim sr As StreamReader = New StreamReader(response.GetResponseStream())
-            Dim txtFile As String
-            txtFile = sr.ReadToEnd()
-            sr.Close()
-            response.Close()
+            Using response As HttpWebResponse = myWebrequest.GetResponse(), sr As StreamReader = New StreamReader(response.GetResponseStream())
+                Dim txtFile As String
+                txtFile = sr.ReadToEnd()
+                sr.Close()
+                response.Close()
 
-            Return txtFile
+                Return txtFile
+            End Using
         Catch ex As Exception 'Opps 
             Return ""
         End Try

@@ -6,6 +6,7 @@ Module Module7
         Dim myMessage As Object
         myMessage = New frmInfoSmall(message)
         myMessage.ShowDialog()
+        myMessage.Dispose()
         myMessage = Nothing
         Threading.Thread.Sleep(500)
     End Sub
@@ -13,6 +14,7 @@ Module Module7
         Dim myMessage As Object
         myMessage = New frmInfo(message)
         myMessage.ShowDialog()
+        myMessage.Dispose()
         myMessage = Nothing
         Threading.Thread.Sleep(500)
     End Sub
@@ -35,9 +37,9 @@ Module Module7
         Dim WriteUsrReg As String
         ' A blank phone or country deletes that registry value instead of writing it.
         WriteUsrReg = RegWrite("Software\Beep\norleTro", "UserId", userPhone)
-        WriteUsrReg = RegWrite("Software\Beep\norleTro", "CountryId", country)
+        WriteUsrReg = RegWrite("Software\Beep\norleTro", "CountryId", country) And CBool(WriteUsrReg)
 
-        ' Only the CountryId write result is returned, so a failed UserId write goes unreported.
+        ' True only when both writes succeeded.
         Return WriteUsrReg
 
     End Function

@@ -31,7 +31,7 @@ Module Module8
 
         'Next, I add the email subject
         If Subject <> "" Then
-            sMail += "?subject=" & Subject
+            sMail += "?subject=" & Uri.EscapeDataString(Subject)
         End If
 
         'Now i add the email body message
@@ -39,7 +39,7 @@ Module Module8
         If Body <> "" Then
             'Conditionally Add ? or & based on whether subject was appended
             sMail = sMail & IIf(Subject = "", "?", "&")
-            sMail = sMail & "body=" & Body
+            sMail = sMail & "body=" & Uri.EscapeDataString(Body)
         End If
 
         'Finally, launch the default email client

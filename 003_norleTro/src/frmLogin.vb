@@ -137,11 +137,13 @@ Public Class frmLogin
         If isConnectionAvailable() = True Then
             Timer1.Enabled = False
         Else
+            Timer1.Enabled = False
             geezerMsgBoxSmall("Unable to Proceed No Internet connection available")
+            Timer1.Enabled = True
             Exit Sub
         End If
 
-        t3 = New Thread(AddressOf getCountrydata)
+        t3 = New Thread(Sub() Me.Invoke(New MethodInvoker(AddressOf getCountrydata)))
         t3.Priority = ThreadPriority.AboveNormal
         t3.Name = "getCountrydata"
         t3.Start()
@@ -156,7 +158,7 @@ Public Class frmLogin
         Dim endThread As Integer = 0
         Do Until endThread > 0
             If ProgressBar1.Value < ProgressBar1.Maximum Then
-                ProgressBar1.Value = ProgressBar1.Value + 10
+                Me.Invoke(New MethodInvoker(Sub() ProgressBar1.Value = ProgressBar1.Value + 10))
                 Thread.Sleep(CInt(650 * Math.Sqrt(ProgressBar1.Value)))
             Else
                 'end the loop and show an alarm that countries are not loading.
@@ -171,7 +173,7 @@ Public Class frmLogin
             End If
             'Display Error Message
             geezerMsgBoxSmall("Error: Unable to load countries")
-            Me.Close()
+            Me.Invoke(New MethodInvoker(AddressOf Close))
         End If
     End Sub
 
@@ -220,6 +222,7 @@ Public Class frmLogin
             Else
                 t3.Abort()
             End If
+            t4.Abort()
             Me.Close()
         End Try
         MaskedTextBox_phoneNumber.Focus()
@@ -260,12 +263,16 @@ Public Class frmLogin
 
             'Convert Web Query to String
             texstr = System.Text.Encoding.Default.GetString(Data)
-            tokens = texstr.Split(vbCrLf.ToCharArray)
+            tokens = texstr.Split(New String() {vbCrLf, vbCr, vbLf}, StringSplitOptions.None)
             If System.Text.Encoding.Default.GetString(Data).StartsWith("t") = False AndAlso System.Text.Encoding.Default.GetString(Data).StartsWith("f") = True Then
                 'Password is NOT Accepted. Display the Login Forms again
                 userName = ""
                 Me.Cursor() = Cursors.Default
                 Return "Deny"
+            End If
+            If texstr.StartsWith("t") = False Then
+                Me.Cursor() = Cursors.Default
+                Return "Error"
             End If
             'Password Accepted. Proceed to get the Users Contact Data
             'return username
@@ -544,7 +551,7 @@ Public Class frmLogin
         arrayCountry(0, 216) = "Zambia"
         arrayCountry(0, 217) = "Zimbabwe"
 
-        arrayCountry(1, 0) = "962"
+        arrayCountry(1, 0) = "355"
         arrayCountry(1, 1) = "33"
         arrayCountry(1, 2) = "244"
         arrayCountry(1, 3) = "809"
@@ -611,7 +618,7 @@ Public Class frmLogin
         arrayCountry(1, 64) = "596"
         arrayCountry(1, 65) = "594"
         arrayCountry(1, 66) = "689"
-        arrayCountry(1, 67) = "220"
+        arrayCountry(1, 67) = "241"
         arrayCountry(1, 68) = "7"
         arrayCountry(1, 69) = "49"
         arrayCountry(1, 70) = "233"
@@ -1075,7 +1082,7 @@ Public Class frmLogin
             End Select
             SuppressChange = False
         End If
-        If OutlookSelected Or OutlookExpressSelected Or PhoneSelected Then
+        If (OutlookSelected Or OutlookExpressSelected Or PhoneSelected) And Frm2_ComboBox_Country.Items.Count > 0 Then
             XpButton_OK.Enabled = True
         Else
             XpButton_OK.Enabled = False

@@ -343,7 +343,7 @@ Public Class frmMain
         Dim isConnected As Boolean = IsConnectionAvailable()
 
         ' Priority is raised only while the check and any icon or control changes run, then
-        ' dropped back below normal.
+        ' dropped back below normal. The icon and controls are changed on the form's thread.
         t.Priority = Threading.ThreadPriority.Normal
         If isConnected Then
 
@@ -351,8 +351,8 @@ Public Class frmMain
             ' False, so the first connected check sets the connected icon. A first check that
             ' finds no connection changes nothing.
             If prevConnStatus = False Then
-                setConnected()
-                net_connect_true()
+                Me.Invoke(New MethodInvoker(AddressOf setConnected))
+                Me.Invoke(New MethodInvoker(AddressOf net_connect_true))
             End If
 
             prevConnStatus = True
@@ -361,8 +361,8 @@ Public Class frmMain
             ' The disconnected icon and the lost-network picture appear only when the connection
             ' drops after being seen as up.
             If prevConnStatus = True Then
-                setDisconnected()
-                net_connect_false()
+                Me.Invoke(New MethodInvoker(AddressOf setDisconnected))
+                Me.Invoke(New MethodInvoker(AddressOf net_connect_false))
             End If
 
             prevConnStatus = False

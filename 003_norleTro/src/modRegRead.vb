@@ -72,7 +72,7 @@ ErrorHandler:
             If RegDelete(sKey, sValueName, lOptionalHKey) = True Then
                 Return True
             End If
-            ' Reached when the delete failed, for example because the value did not exist. The
+            ' Reached when the delete failed, for example because the key did not exist. The
             ' function then returns False.
             Exit Function
         End If
@@ -147,8 +147,8 @@ ErrorHandler:
     End Function
 
     ''' <summary>
-    ''' Returns False if the key or the value is missing, because DeleteValue without a second
-    ''' argument raises an error for an absent value.
+    ''' Returns False if the key is missing. An absent value is no error, so the key is always
+    ''' closed.
     ''' </summary>
     Function RegDelete(ByVal sKey As String, ByVal sValueName As String, Optional ByVal lOptionalHKey As HKEYS = HKEYS.HKEY_CURRENT_USER) As Boolean
 
@@ -157,27 +157,27 @@ ErrorHandler:
             Case HKEYS.HKEY_CLASSES_ROOT
                 Dim hkey As RegistryKey = Registry.ClassesRoot
                 hkey = Registry.ClassesRoot.OpenSubKey(sKey, True)
-                hkey.DeleteValue(sValueName)
+                hkey.DeleteValue(sValueName, False)
                 hkey.Close()
             Case HKEYS.HKEY_LOCAL_MACHINE
                 Dim hkey As RegistryKey = Registry.LocalMachine
                 hkey = Registry.LocalMachine.OpenSubKey(sKey, True)
-                hkey.DeleteValue(sValueName)
+                hkey.DeleteValue(sValueName, False)
                 hkey.Close()
             Case HKEYS.HKEY_USERS
                 Dim hkey As RegistryKey = Registry.Users
                 hkey = Registry.Users.OpenSubKey(sKey, True)
-                hkey.DeleteValue(sValueName)
+                hkey.DeleteValue(sValueName, False)
                 hkey.Close()
             Case HKEYS.HKEY_PERFORMANCE_DATA
                 Dim hkey As RegistryKey = Registry.PerformanceData
                 hkey = Registry.PerformanceData.OpenSubKey(sKey, True)
-                hkey.DeleteValue(sValueName)
+                hkey.DeleteValue(sValueName, False)
                 hkey.Close()
             Case Else
                 Dim hkey As RegistryKey = Registry.CurrentUser
                 hkey = Registry.CurrentUser.OpenSubKey(sKey, True)
-                hkey.DeleteValue(sValueName)
+                hkey.DeleteValue(sValueName, False)
                 hkey.Close()
         End Select
         Return True

@@ -65,7 +65,7 @@ Public Class norleTro
 
         Call TB_GetDesktopWorkArea(barPosition, screenHeight, screenWidth, barHeight)
         ' Height is capped at 580, or shrunk to barHeight when that is shorter.
-        If barHeight > 580 Then
+        If barHeight >= 580 Then
             Me.Height = 580
         ElseIf barHeight < 580 Then
             Me.Height = barHeight

@@ -1,7 +1,7 @@
 ' STAND-IN for a mobile phone on a COM port (a device, not here): a console program that answers, on
 ' standard input/output, the AT phone-book commands the Contact Importer sends. socat puts it on a
 ' pseudo-terminal: socat pty,raw,echo=0,link=COM3 EXEC:"mono Phone.exe phonebook.txt"
-' The phone-book file has one entry a line: memory (ME or SM),index,number,name
+' The phone-book file has one entry a line: memory (ME or SM),index (1 to 20),number,name
 Imports System.IO
 Imports System.Text
 
@@ -39,9 +39,9 @@ Module PhoneStandIn
         ElseIf upper = "AT+GMM" Then
             lines.Add("Stand-in Phone")
         ElseIf upper = "AT+CPBR=?" Then
-            lines.Add("+CPBR: (1-250),40,16")
+            lines.Add("+CPBR: (1-20),40,16")
         ElseIf upper = "AT+CPBS?" Then
-            lines.Add("+CPBS: """ & memory & """," & entries.Count & ",250")
+            lines.Add("+CPBS: """ & memory & """," & entries.Count & ",20")
         ElseIf upper = "AT+CPBS=""ME""" OrElse upper = "AT+CPBS=""SM""" Then
             memory = upper.Substring(9, 2)
         ElseIf upper.StartsWith("AT+CPBR=") Then

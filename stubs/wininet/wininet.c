@@ -4,7 +4,7 @@
 #include <ifaddrs.h>
 #include <net/if.h>
 
-int InternetGetConnectedState(long long *flags, long long reserved)
+int InternetGetConnectedState(unsigned int *flags, unsigned int reserved)
 {
     struct ifaddrs *all, *p;
     int up = 0;

@@ -118,10 +118,12 @@ Public Class EditorTests
             editor.List_OutlookInit.SetItemChecked(0, True)
             editor.List_OutlookInit.SelectedIndex = 3
             editor.List_OutlookInit.SetItemChecked(3, True)
+            editor.TextBox_Company.Text = "Acme, Lee & Co"
+            CallPrivate(editor, "GroupBox3_OnExit", editor.GroupBox3, EventArgs.Empty)
             Dim messages As List(Of String) = Upload(editor, 4)
             Assert.Equal({"Please be patient while your contacts are updated.", "Contact update complete."}, messages)
             Assert.Contains("61412345678,Greta,Green,--,61466666666,n", service.StoredContacts())
-            Assert.Contains("61412345678,Kim,Lee,Acme,61488888888,n", service.StoredContacts())
+            Assert.Contains("61412345678,Kim,Lee,Acme Lee  Co,61488888888,n", service.StoredContacts())
             Assert.Equal({"0422222222 Alice Smith", "0411111111 Bob Builder", "0466666666 Greta Green", "0488888888 Kim Lee"}, Lines(editor.List_GeezerServer))
             Assert.Equal({"0477777777 Harry Hill", "447700900123 Jack Jones"}, Lines(editor.List_OutlookInit))
         End Using
@@ -144,7 +146,7 @@ Public Class EditorTests
 
     ''' <summary>The phone stand-in, linked by socat to a pty named COM7 in the working folder.</summary>
     Private Function StartPhone() As Process
-        File.WriteAllLines(Path.Combine(service.Folder, "phonebook.txt"), {"ME,1,+61433333333,Carol Phone", "ME,2,0444444444,Dave", "SM,1,0455555555,Erin Sim"})
+        File.WriteAllLines(Path.Combine(service.Folder, "phonebook.txt"), {"ME,1,+61433333333,Carol Phone", "ME,12,0444444444,Dave", "SM,1,0455555555,Erin Sim"})
         Dim phoneExe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/Phone/bin/Debug/Phone.exe"))
         Dim socat As Process = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=COM7 ""EXEC:mono " & phoneExe & " phonebook.txt""") With {.UseShellExecute = False, .WorkingDirectory = service.Folder})
         For i As Integer = 1 To 50

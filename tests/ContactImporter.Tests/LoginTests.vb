@@ -1,12 +1,24 @@
-''' <summary>The login dialog and MainContact, against the web service stand-in.</summary>
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+
+''' <summary>
+''' The login dialog and MainContact, against the web service stand-in; a control touched from a thread
+''' other than its own fails, as on Windows.
+''' </summary>
 Public Class LoginTests
-    Implements IClassFixture(Of Service)
+    Implements IClassFixture(Of Service), IDisposable
 
     Private Const Key As String = "Software\Beep\norleTro"
 
     Public Sub New(ByVal service As Service)
         retrievePasswordCount = 0
         acceptLogin = False
+        Control.CheckForIllegalCrossThreadCalls = True
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Control.CheckForIllegalCrossThreadCalls = False
     End Sub
 
     ''' <summary>Opens the dialog as MainContact does and waits until the countries are loaded.</summary>
@@ -33,6 +45,88 @@ Public Class LoginTests
         RegWrite(Key, "CountryId", "32")
         Using login As frmLogin = OpenLogin()
             Assert.Equal("Canada", login.Frm2_ComboBox_Country.SelectedItem)
+        End Using
+        RegWrite(Key, "CountryId", "300")
+        Using login As frmLogin = OpenLogin()
+            Assert.False(login.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OfflineTheDialogWarnsOnceAtATimeAndLoginWaitsForTheCountries()
+        Dim mostOpen As Integer = 0
+        Dim started As Date = Date.Now
+        Dim watcher As New Timer With {.Interval = 50}
+        AddHandler watcher.Tick,
+            Sub()
+                Dim boxes As List(Of frmInfoSmall) = Application.OpenForms.OfType(Of frmInfoSmall)().Where(Function(f) f.Visible).ToList()
+                mostOpen = Math.Max(mostOpen, boxes.Count)
+                If Date.Now > started.AddSeconds(1.5) Then boxes.ForEach(Sub(b) b.Close())
+            End Sub
+        SetLink(False)
+        Try
+            Using login As New frmLogin
+                login.Show()
+                login.CheckBox1.Checked = False
+                Assert.False(login.XpButton_OK.Enabled)
+                watcher.Start()
+                Pump(2500)
+                watcher.Stop()
+            End Using
+        Finally
+            SetLink(True)
+        End Try
+        Assert.Equal(1, mostOpen)
+    End Sub
+
+    ''' <summary>Runs check with the service's reply replaced by the given body.</summary>
+    Private Shared Function Replying(ByVal body As String, ByVal check As Func(Of Object)) As Object
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim server As New Threading.Thread(
+            Sub()
+                Using client As TcpClient = listener.AcceptTcpClient(), reader As New StreamReader(client.GetStream(), Text.Encoding.ASCII)
+                    Dim line As String, length As Integer = 0
+                    Do
+                        line = reader.ReadLine()
+                        If line.StartsWith("Content-Length:", StringComparison.OrdinalIgnoreCase) Then length = CInt(line.Substring(15))
+                    Loop Until line = ""
+                    reader.ReadBlock(New Char(length - 1) {}, 0, length)
+                    Dim reply As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Length: " & body.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf & body)
+                    client.GetStream().Write(reply, 0, reply.Length)
+                End Using
+            End Sub)
+        server.Start()
+        Dim serviceProxy As IWebProxy = WebRequest.DefaultWebProxy
+        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & CType(listener.LocalEndpoint, IPEndPoint).Port)
+        Try
+            Return check()
+        Finally
+            WebRequest.DefaultWebProxy = serviceProxy
+            server.Join(5000)
+            listener.Stop()
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub OnlyATrueReplyLogsInWhateverItsLinesEndIn()
+        Using login As frmLogin = OpenLogin()
+            userPhone = "61412345678"
+            userPass = "secret"
+            Assert.Equal("Accept", Replying("true" & vbCrLf & "Jane Citizen" & vbCrLf, Function() CallPrivate(login, "checkPassword", 0)))
+            Assert.Equal("Jane Citizen", userName)
+            Assert.Equal("Error", Replying("<html>Service unavailable</html>", Function() CallPrivate(login, "checkPassword", 0)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PhoneNumbersTakeTheirCountrysPrefix()
+        Using login As frmLogin = OpenLogin()
+            For Each c As String() In {New String() {"Albania, Socialist Republic of", "355"}, New String() {"Gabon Republic", "241"}}
+                Dim args As Object() = {"0612345678", c(0), False}
+                CallPrivate(login, "convertPhoneNumber", args)
+                Assert.Equal(c(1) & "612345678", args(0))
+            Next
         End Using
     End Sub
 

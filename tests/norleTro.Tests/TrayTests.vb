@@ -106,6 +106,24 @@ Public Class TrayTests
         Assert.Equal({False, True}, {MenuVisible(mnuLocShow), MenuVisible(mnuLocHide)})
     End Sub
 
+    ''' <summary>
+    ''' Runs the connection check on a thread of its own, as the monitor does, while this thread pumps;
+    ''' a control touched from the wrong thread fails there, as on Windows.
+    ''' </summary>
+    Private Sub CheckFromTheMonitor()
+        Dim monitor As New Threading.Thread(Sub() CallPrivate(main, "foreground_checkNetConn")) With {.IsBackground = True}
+        Control.CheckForIllegalCrossThreadCalls = True
+        Try
+            monitor.Start()
+            For i As Integer = 1 To 100
+                Pump(50)
+                If Not monitor.IsAlive Then Exit For
+            Next
+        Finally
+            Control.CheckForIllegalCrossThreadCalls = False
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MonitorSwapsIconAndPopupWhenTheConnectionDropsAndReturns()
         main.mnuLogin.PerformClick()
@@ -113,7 +131,7 @@ Public Class TrayTests
         Dim connectedIcon As Icon = main.ntfSystemInfo.Icon
         Try
             SetLink(False)
-            CallPrivate(main, "foreground_checkNetConn")
+            CheckFromTheMonitor()
             Assert.True(Popup.picLostNet.Visible)
             Assert.False(Popup.WebBrowser1.Visible)
             Assert.NotSame(connectedIcon, main.ntfSystemInfo.Icon)
@@ -121,7 +139,7 @@ Public Class TrayTests
             SetLink(True)
         End Try
         Dim lostIcon As Icon = main.ntfSystemInfo.Icon
-        CallPrivate(main, "foreground_checkNetConn")
+        CheckFromTheMonitor()
         Assert.False(Popup.picLostNet.Visible)
         Assert.True(Popup.WebBrowser1.Visible)
         Assert.NotSame(lostIcon, main.ntfSystemInfo.Icon)
