@@ -40,18 +40,15 @@ Module Module2
         Dim rKey As Integer
         InternetGetConnectedState(rKey, 0)
 
-        Select Case rKey And &HF
-            Case 1 To 15
-                Select Case True
-                    Case (rKey And 1) <> 0
-                        Return "Modem"
-                    Case (rKey And 2) <> 0
-                        Return "LAN"
-                    Case (rKey And 4) <> 0
-                        Return "Proxy"
-                    Case (rKey And 8) <> 0
-                        Return "Modem Busy"
-                End Select
+        Select Case True
+            Case (rKey And 1) <> 0
+                Return "Modem"
+            Case (rKey And 2) <> 0
+                Return "LAN"
+            Case (rKey And 4) <> 0
+                Return "Proxy"
+            Case (rKey And 8) <> 0
+                Return "Modem Busy"
         End Select
     End Function
 

@@ -54,8 +54,6 @@ Module Module4
             Using response As HttpWebResponse = myWebrequest.GetResponse(), sr As StreamReader = New StreamReader(response.GetResponseStream())
                 Dim txtFile As String
                 txtFile = sr.ReadToEnd()
-                sr.Close()
-                response.Close()
 
                 Return txtFile
             End Using

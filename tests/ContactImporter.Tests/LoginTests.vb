@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
-
 ''' <summary>
 ''' The login dialog and MainContact, against the web service stand-in; a control touched from a thread
 ''' other than its own fails, as on Windows.
@@ -79,43 +75,17 @@ Public Class LoginTests
         Assert.Equal(1, mostOpen)
     End Sub
 
-    ''' <summary>Runs check with the service's reply replaced by the given body.</summary>
-    Private Shared Function Replying(ByVal body As String, ByVal check As Func(Of Object)) As Object
-        Dim listener As New TcpListener(IPAddress.Loopback, 0)
-        listener.Start()
-        Dim server As New Threading.Thread(
-            Sub()
-                Using client As TcpClient = listener.AcceptTcpClient(), reader As New StreamReader(client.GetStream(), Text.Encoding.ASCII)
-                    Dim line As String, length As Integer = 0
-                    Do
-                        line = reader.ReadLine()
-                        If line.StartsWith("Content-Length:", StringComparison.OrdinalIgnoreCase) Then length = CInt(line.Substring(15))
-                    Loop Until line = ""
-                    reader.ReadBlock(New Char(length - 1) {}, 0, length)
-                    Dim reply As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Length: " & body.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf & body)
-                    client.GetStream().Write(reply, 0, reply.Length)
-                End Using
-            End Sub)
-        server.Start()
-        Dim serviceProxy As IWebProxy = WebRequest.DefaultWebProxy
-        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & CType(listener.LocalEndpoint, IPEndPoint).Port)
-        Try
-            Return check()
-        Finally
-            WebRequest.DefaultWebProxy = serviceProxy
-            server.Join(5000)
-            listener.Stop()
-        End Try
-    End Function
-
     <Fact>
     Public Sub OnlyATrueReplyLogsInWhateverItsLinesEndIn()
         Using login As frmLogin = OpenLogin()
             userPhone = "61412345678"
             userPass = "secret"
-            Assert.Equal("Accept", Replying("true" & vbCrLf & "Jane Citizen" & vbCrLf, Function() CallPrivate(login, "checkPassword", 0)))
+            Dim result As Object = Nothing
+            WithReplies(Function(request) "true" & vbCrLf & "Jane Citizen" & vbCrLf, Sub() result = CallPrivate(login, "checkPassword", 0))
+            Assert.Equal("Accept", result)
             Assert.Equal("Jane Citizen", userName)
-            Assert.Equal("Error", Replying("<html>Service unavailable</html>", Function() CallPrivate(login, "checkPassword", 0)))
+            WithReplies(Function(request) "<html>Service unavailable</html>", Sub() result = CallPrivate(login, "checkPassword", 0))
+            Assert.Equal("Error", result)
         End Using
     End Sub
 

@@ -1,7 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Text
-
 ''' <summary>The tray program's jobs, through frmMain and its popup as Module1 starts them.</summary>
 Public Class TrayTests
     Implements IDisposable
@@ -49,39 +45,16 @@ Public Class TrayTests
 
     <Fact>
     Public Sub UpdateCheckNagsWhileOutOfDateAndResetsWhenCurrent()
-        Dim listener As New TcpListener(IPAddress.Loopback, 0)
-        listener.Start()
         Dim served As String = "9.1.0"
-        Dim server As New Threading.Thread(
+        WithReplies(Function(request) If(request.Contains("http://www.updates.example/version/version.txt"), served, ""),
             Sub()
-                Try
-                    Do
-                        Using conn As TcpClient = listener.AcceptTcpClient()
-                            Dim stream As NetworkStream = conn.GetStream()
-                            Dim buffer(4095) As Byte
-                            Dim request As String = Encoding.ASCII.GetString(buffer, 0, stream.Read(buffer, 0, buffer.Length))
-                            Dim body As String = If(request.Contains("http://www.updates.example/version/version.txt"), served, "")
-                            Dim reply As Byte() = Encoding.ASCII.GetBytes("HTTP/1.0 200 OK" & vbCrLf & "Content-Length: " & body.Length & vbCrLf & vbCrLf & body)
-                            stream.Write(reply, 0, reply.Length)
-                        End Using
-                    Loop
-                Catch ex As SocketException
-                End Try
+                RegWrite(Key, "timesNotified", "6")
+                Module4.getVersionFromWeb()
+                Assert.Equal("7", RegRead(Key, "timesNotified"))
+                served = New AssemblyInfo().Version
+                Module4.getVersionFromWeb()
+                Assert.Equal("0", RegRead(Key, "timesNotified"))
             End Sub)
-        server.Start()
-        Dim oldProxy As IWebProxy = WebRequest.DefaultWebProxy
-        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & CType(listener.LocalEndpoint, IPEndPoint).Port)
-        Try
-            RegWrite(Key, "timesNotified", "6")
-            Module4.getVersionFromWeb()
-            Assert.Equal("7", RegRead(Key, "timesNotified"))
-            served = New AssemblyInfo().Version
-            Module4.getVersionFromWeb()
-            Assert.Equal("0", RegRead(Key, "timesNotified"))
-        Finally
-            WebRequest.DefaultWebProxy = oldProxy
-            listener.Stop()
-        End Try
     End Sub
 
     <Fact>

@@ -1,3 +1,6 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
 Imports System.Reflection
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -51,6 +54,45 @@ Public Module Ui
         End Try
         Return seen
     End Function
+
+    ''' <summary>
+    ''' Runs an action with the default proxy pointed at a server on this machine that answers each
+    ''' request with the body that answer gives for the request's head, as a service other than the
+    ''' stand-in would.
+    ''' </summary>
+    Public Sub WithReplies(ByVal answer As Func(Of String, String), ByVal action As Action)
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim server As New Threading.Thread(
+            Sub()
+                Try
+                    Do
+                        Using client As TcpClient = listener.AcceptTcpClient(), reader As New StreamReader(client.GetStream(), Text.Encoding.ASCII)
+                            Dim head As New Text.StringBuilder, line As String, length As Integer = 0
+                            Do
+                                line = If(reader.ReadLine(), "")
+                                head.AppendLine(line)
+                                If line.StartsWith("Content-Length:", StringComparison.OrdinalIgnoreCase) Then length = CInt(line.Substring(15))
+                            Loop Until line = ""
+                            reader.ReadBlock(New Char(length) {}, 0, length)
+                            Dim body As String = answer(head.ToString())
+                            Dim reply As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Length: " & body.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf & body)
+                            client.GetStream().Write(reply, 0, reply.Length)
+                        End Using
+                    Loop
+                Catch ex As SocketException
+                End Try
+            End Sub) With {.IsBackground = True}
+        server.Start()
+        Dim serviceProxy As IWebProxy = WebRequest.DefaultWebProxy
+        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & CType(listener.LocalEndpoint, IPEndPoint).Port)
+        Try
+            action()
+        Finally
+            WebRequest.DefaultWebProxy = serviceProxy
+            listener.Stop()
+        End Try
+    End Sub
 
     Public Sub SetLink(ByVal up As Boolean)
         For Each dev As String In {"v0", "v1"}
