@@ -1180,15 +1180,12 @@ Public Class frmContact
 		Dim myCommand, memoryText, memoryContact As String
 		Dim memorySize As String
 
-		Dim rndNumber As System.Int32 = New Random().Next(1, 11)
-
-
 		Dim i, location As Integer
 		Dim memorySizeNo As Double
 		Dim result2 As String
 		Dim name, phoneNumber, myText As String
 
-		Dim rdeferentialArray(4) As String
+		Dim memoryBankCommands(4) As String
 
 
 		m_CommPort.Open(m_ModemPort, 9600, 8, Rs232.DataParity.Parity_None, Rs232.DataStopBit.StopBit_1, 4096)
@@ -1211,8 +1208,8 @@ Public Class frmContact
 		memoryText = memoryText.Replace(":", "")
 
 		Label4.Text = Label4.Text & vbCrLf & "Memory:     0% "
-		rdeferentialArray(1) = "AT+CPBS=""ME"""
-		rdeferentialArray(2) = "AT+CPBS=""SM"""
+		memoryBankCommands(1) = "AT+CPBS=""ME"""
+		memoryBankCommands(2) = "AT+CPBS=""SM"""
 		Dim memoryBank As Integer
 		For memoryBank = 1 To 2
 			Dim i2 As Integer
@@ -1222,7 +1219,7 @@ Public Class frmContact
 			Label4.Text = Label4.Text & "Memory:     " & Math.Round((memoryBank - 1) / 2 * 100).ToString & "%"
 			Thread.Sleep(200)
 			Application.DoEvents()
-			myCommand = rdeferentialArray(memoryBank)
+			myCommand = memoryBankCommands(memoryBank)
 			Thread.Sleep(2000)
 			Application.DoEvents()
 			result2 = getMsgFromCom2(myCommand, m_ModemPort)

@@ -892,27 +892,27 @@ CVS_ErrorHandler:
 
     Public Sub TB_Dock(ByVal frm As Form, ByVal iWhere As eDock)
 
-        Dim BetterExcel As New BGLocLocLoc
-        Dim sRangeString As String
+        Dim windowMenu As New BGLocLocLoc
+        Dim sDockText As String
 
-        With BetterExcel
+        With windowMenu
             Select Case iWhere
             Case eDock.eLeft
-                sRangeString = "&Left"
+                sDockText = BGLocLocLoc.mcsDockLeft
             Case eDock.eRight
-                sRangeString = "&Right"
+                sDockText = BGLocLocLoc.mcsDockRight
             Case eDock.eBottom
-                sRangeString = "&Bottom"
+                sDockText = BGLocLocLoc.mcsDockBottom
             Case eDock.eTop
-                sRangeString = "&Top"
+                sDockText = BGLocLocLoc.mcsDockTop
             Case eDock.eFullScreen
-                sRangeString = "&Full Screen"
+                sDockText = BGLocLocLoc.mcsFullScreen
             End Select
 
             ' An unassigned String compares equal to "" in VB, so an unmapped eDock value skips
             ' the Dock call.
-            If sRangeString <> "" Then
-                .Dock(frm, sRangeString)
+            If sDockText <> "" Then
+                .Dock(frm, sDockText)
             End If
 
         End With
@@ -960,17 +960,13 @@ CVS_ErrorHandler:
         ' = 549.
         Dim ctl As Control
         Dim T As Integer
-        Dim cnt As Control
-        Dim control As Control
 
         T = mdi.ClientSize.Height
         For Each ctl In mdi.Controls
-            cnt = ctl
-            control = cnt
-            With control
+            With ctl
                 If .GetContainerControl Is mdi Then
                     If .Dock = DockStyle.Top Or .Dock = DockStyle.Bottom Then
-                        T = T - cnt.Size.Height
+                        T = T - .Size.Height
                     End If
                 End If
             End With
@@ -986,17 +982,13 @@ CVS_ErrorHandler:
         ' Same rule as GetMDIScaleHeight, but for controls docked Left or Right.
         Dim ctl As Control
         Dim L As Integer
-        Dim cnt As Control
-        Dim ctrl As Control
 
         L = mdi.ClientSize.Width
         For Each ctl In mdi.Controls
-            cnt = ctl
-            ctrl = cnt
-            With ctrl
+            With ctl
                 If .GetContainerControl Is mdi Then
                     If .Dock = DockStyle.Left Or .Dock = DockStyle.Right Then
-                        L = L - cnt.Size.Width
+                        L = L - .Size.Width
                     End If
                 End If
             End With
