@@ -66,14 +66,10 @@ Module Module10
         md5hash = New System.Security.Cryptography.MD5CryptoServiceProvider()
         Dim result() As Byte
         Dim source() As Byte
-        Dim b64 As String
         Dim sb As System.Text.StringBuilder
 
         source = System.Text.Encoding.ASCII.GetBytes(strtomd5)
         result = md5hash.ComputeHash(source)
-
-        b64 = Convert.ToBase64String(result)
-
 
         sb = New System.Text.StringBuilder
         Try

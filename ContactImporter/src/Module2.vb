@@ -22,8 +22,7 @@ Module Module2
     Public Function IsConnectedToInternet() As Boolean
         Dim rKey As Integer
         Try
-            Dim retval As Boolean = InternetGetConnectedState(rKey, 0)
-            Return retval
+            Return InternetGetConnectedState(rKey, 0)
         Catch ex As Exception
 
             geezerMsgBoxSmall("An error has occured. ID: a243fdk")
@@ -58,8 +57,7 @@ Module Module2
     ''' </summary>
     Public Function IsConnectionAvailable() As Boolean
         Try
-            Dim MyInternetConnectionAvailable As Boolean = IsConnectedToInternet()
-            Return MyInternetConnectionAvailable
+            Return IsConnectedToInternet()
         Catch ex As Exception
 
             geezerMsgBoxSmall("An error has occured. ID: 25t4hh5")

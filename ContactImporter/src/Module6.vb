@@ -8,15 +8,9 @@ Module Module6
     Public Sub setmemory()
         ' Any failure is ignored. Passing -1 as both sizes asks Windows to trim the working set.
         Try
-            Dim MyProcess As Object
-            ' Get the current process.
-            MyProcess = System.Diagnostics.Process.GetCurrentProcess
-
             ' Set the process's minimum and maximum working sets.
             ' Pass in -1 as both minimum and maximum to empty the working set.
             SetProcessWorkingSetSize(-1, -1, -1)
-            ' Release the process object.
-            MyProcess = Nothing
 
 
         Catch ex As Exception

@@ -58,8 +58,7 @@ Public Class NorleTroClient
         For Each objHash In objHashA
             sb.Append(objHash.ToString("x2"))
         Next
-        Dim strBA As String = sb.ToString()
-        Return strBA
+        Return sb.ToString()
     End Function
 
     'Post to php for norleTro desktop
@@ -67,7 +66,6 @@ Public Class NorleTroClient
         Dim webClient As New System.Net.WebClient
         Dim postArray() As Byte = System.Text.Encoding.ASCII.GetBytes(Data)
         Dim resultArray() As Byte
-        Dim result As String
 
         Try
             'Add header
@@ -76,9 +74,7 @@ Public Class NorleTroClient
             webClient.Headers.Add("user-agent", "norleTro Desktop")
             'get result
             resultArray = webClient.UploadData(URL, "POST", postArray)
-            result = (System.Text.Encoding.Default.GetString(resultArray))
-
-            Return result
+            Return System.Text.Encoding.Default.GetString(resultArray)
         Catch
 
             Return "GeezerError"
@@ -105,15 +101,11 @@ Public Class NorleTroClient
     End Function
 
     Public Function ReadEmailFromReg(ByVal emailNumber) As String
-        Dim emailId As String
-        emailId = RegRead("Software\Beep\norleTro", "Email" & emailNumber)
-        Return emailId
+        Return RegRead("Software\Beep\norleTro", "Email" & emailNumber)
     End Function
 
     Public Function WriteEmailInReg(ByVal email, ByVal emailNumber) As String
-        Dim regRet As String
-        regRet = RegWrite("Software\Beep\norleTro", "Email" & emailNumber, email)
-        Return regRet
+        Return RegWrite("Software\Beep\norleTro", "Email" & emailNumber, email)
     End Function
 
 End Class

@@ -72,32 +72,32 @@ sError:
                 Case HKEYS.HKEY_CLASSES_ROOT
                     Dim oRegKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot
                     oRegKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(sKey, True)
-                    oRegKey.SetValue(sValueName, CType(sValue, Object))
+                    oRegKey.SetValue(sValueName, sValue)
                     oRegKey.Close()
 
                 Case HKEYS.HKEY_LOCAL_MACHINE
                     Dim oRegKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine
                     oRegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(sKey, True)
-                    oRegKey.SetValue(sValueName, CType(sValue, Object))
+                    oRegKey.SetValue(sValueName, sValue)
                     oRegKey.Close()
 
                 Case HKEYS.HKEY_USERS
                     Dim oRegKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.Users
                     oRegKey = Microsoft.Win32.Registry.Users.OpenSubKey(sKey, True)
-                    oRegKey.SetValue(sValueName, CType(sValue, Object))
+                    oRegKey.SetValue(sValueName, sValue)
                     oRegKey.Close()
 
                 Case HKEYS.HKEY_PERFORMANCE_DATA
                     Dim oRegKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.PerformanceData
                     oRegKey = Microsoft.Win32.Registry.PerformanceData.OpenSubKey(sKey, True)
-                    oRegKey.SetValue(sValueName, CType(sValue, Object))
+                    oRegKey.SetValue(sValueName, sValue)
                     oRegKey.Close()
 
                 Case Else
                     'CurrentUser
                     Dim oRegKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser
                     oRegKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(sKey, True)
-                    oRegKey.SetValue(sValueName, CType(sValue, Object))
+                    oRegKey.SetValue(sValueName, sValue)
                     oRegKey.Close()
             End Select
 

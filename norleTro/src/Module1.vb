@@ -28,10 +28,7 @@ Module Module1
     ''' </summary>
     Sub Main()
 
-        Dim myFile As System.Diagnostics.Process
-        myFile = System.Diagnostics.Process.GetCurrentProcess()
-        Dim ModuleName As String = myFile.MainModule.ModuleName
-        myFile = Nothing
+        Dim ModuleName As String = System.Diagnostics.Process.GetCurrentProcess().MainModule.ModuleName
 
         Dim strModName As String = _
            Path.GetFileNameWithoutExtension(ModuleName)
@@ -75,9 +72,7 @@ Module Module1
         t2.Priority = Threading.ThreadPriority.Lowest
 
         ' Naming threads is helpful when you are debugging.
-        Dim ThreadName As String
-        ThreadName = "GetVersionFromWeb"
-        t2.Name = ThreadName
+        t2.Name = "GetVersionFromWeb"
         t2.Start()
     End Sub
 

@@ -25,13 +25,10 @@ Module Module10
         Dim arrbytHashValue() As Byte
         Dim arrbytTmp() As Byte
 
-        Dim strHashData As String
         arrbytTmp = System.Text.Encoding.ASCII.GetBytes(strtomd5)
 
         arrbytHashValue = _
             md5Hasher.ComputeHash(arrbytTmp)
-
-        strHashData = Convert.ToBase64String(arrbytHashValue)
 
         sbuilder = New System.Text.StringBuilder()
         Dim arrbytHashByte As Byte

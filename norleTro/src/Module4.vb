@@ -52,10 +52,7 @@ Module Module4
         Try
             Dim myWebrequest As WebRequest = WebRequest.Create(Url)
             Using response As HttpWebResponse = myWebrequest.GetResponse(), sr As StreamReader = New StreamReader(response.GetResponseStream())
-                Dim txtFile As String
-                txtFile = sr.ReadToEnd()
-
-                Return txtFile
+                Return sr.ReadToEnd()
             End Using
         Catch ex As Exception 'Opps 
             Return ""

@@ -1,12 +1,9 @@
 Module Module6
     Sub setmemory()
-        Dim processname As Object
         Try
-            processname = Process.GetCurrentProcess()
             ' A -1 handle means the current process, and -1 for both sizes asks Windows to trim
             ' its working set. Any error is ignored.
             SetProcessWorkingSetSize(-1, -1, -1)
-            processname = Nothing
         Catch ex As Exception
         End Try
     End Sub

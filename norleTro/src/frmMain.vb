@@ -61,14 +61,14 @@ Public Class frmMain
         Dim verString As String = RegRead("Software\Beep\norleTro", "DisplayWelcomeMsg", HKEYS.HKEY_CURRENT_USER)
 
         ' Adding 0 forces a numeric conversion, so the stored count can be compared with 0 and 1.
-        verString = CStr(CStr(verString) + 0)
+        verString = CStr(verString + 0)
         Select Case (verString)
             ' The balloon shows while the stored count is 0 or 1, and each showing adds 1. So it
             ' appears on at most two launches.
             Case 0, 1
 
                 Me.ntfSystemInfo.ShowBalloon("norleTro", "norleTro Initialised." & vbNewLine & "Left Click Icon -> Show/Hide" & vbNewLine & "Right Click Icon -> Tools & Functions", NETXP.Components.NotifyInfoFlags.Info, 2000)
-                RegWrite("Software\Beep\norleTro", "DisplayWelcomeMsg", CStr(CStr(verString) + 1), HKEYS.HKEY_CURRENT_USER)
+                RegWrite("Software\Beep\norleTro", "DisplayWelcomeMsg", CStr(verString + 1), HKEYS.HKEY_CURRENT_USER)
 
         End Select
 
@@ -207,8 +207,7 @@ Public Class frmMain
         ' Flags 0 and one empty-string object are passed for the target frame, the post data and
         ' the headers.
         Dim Flags As Object = 0
-        Dim TargetFrameName As String = ""
-        Dim PostData As Object = TargetFrameName
+        Dim PostData As Object = ""
 
         Try
             Cursor.Current = Cursors.WaitCursor
@@ -234,8 +233,7 @@ Public Class frmMain
     Private Sub refresh_web()
 
         Dim Flags As Object = 0
-        Dim TargetFrameName As String = ""
-        Dim PostData As Object = TargetFrameName
+        Dim PostData As Object = ""
 
         Try
             Cursor.Current = Cursors.WaitCursor
@@ -248,7 +246,6 @@ Public Class frmMain
             End With
             Cursor.Current = Cursors.Default
             Flags = Nothing
-            TargetFrameName = Nothing
             PostData = Nothing
         Catch ex As Exception
             geezerMsgBoxSmall("Error: ewrfqweqwedc")
@@ -259,8 +256,7 @@ Public Class frmMain
     Private Sub web_logout()
 
         Dim Flags As Object = 0
-        Dim TargetFrameName As String = ""
-        Dim PostData As Object = TargetFrameName
+        Dim PostData As Object = ""
 
         Cursor.Current = Cursors.WaitCursor
         With FormWeb.WebBrowser1

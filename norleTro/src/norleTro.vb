@@ -99,9 +99,7 @@ Public Class norleTro
         ' Navigate's optional arguments are passed as Object variables: zero flags, and an empty
         ' string for the rest.
         Dim noVar As Object = 0
-        Dim naVar As Object
-        Dim varName As String = ""
-        naVar = varName
+        Dim naVar As Object = ""
         Try
             System.Windows.Forms.Cursor.Current() = System.Windows.Forms.Cursors.WaitCursor
             WebBrowser1.Navigate("http://www.textdesk.example/desktop/", noVar, naVar, naVar, naVar)
